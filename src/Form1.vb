@@ -1,0 +1,56 @@
+Imports System.IO
+Imports System.IO.Ports
+
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents SerialPort1 As System.IO.Ports.SerialPort
+
+    ''' <summary>
+    ''' params(0) is the message and params(1) the device number, which names the file under "logs"
+    ''' relative to the working directory.
+    ''' </summary>
+    Sub logfile2(ByVal params)
+        If Not System.IO.Directory.Exists("logs") Then
+            System.IO.Directory.CreateDirectory("logs")
+        End If
+        Dim logStream As FileStream
+        Dim msg As String = params(0)
+        Dim nr As String = params(1)
+        logStream = New System.IO.FileStream("logs/" & nr, FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite)
+        Dim logWriter As StreamWriter = New StreamWriter(logStream)
+        logStream = New System.IO.FileStream("logs/" & nr, FileMode.Append, FileAccess.Write, FileShare.ReadWrite)
+        logWriter = New StreamWriter(logStream)
+
+
+        ' Each entry is one line: timestamp, comma, message, then a semicolon.
+        logWriter.WriteLine(Format(Now, "yyyy-MM-dd HH:mm:ss") & "," & msg & ";")
+        logWriter.Close()
+        logStream.Close()
+        logWriter.Dispose()
+        logStream.Dispose()
+    End Sub
+    Sub writeSerial(ByVal params)
+
+        Try
+            Dim Nr As String
+            Dim data As String
+            Nr = params(1)
+            data = params(2)
+            Dim SerialOpen = SerialPort1.IsOpen
+            ' The port is opened on first use and left open afterwards.
+            If Not SerialPort1.IsOpen Then
+                SerialPort1.Open()
+            End If
+
+            ' The command number goes out terminated by a carriage return.
+            SerialPort1.Write(Nr & vbCr)
+
+        Catch ex As Exception
+            ' Open or write failures are only shown to the user, not rethrown.
+            MessageBox.Show(ex.ToString)
+        Finally
+
+        End Try
+    End Sub
+End Class
