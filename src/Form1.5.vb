@@ -173,6 +173,7 @@ Partial Public Class Form1
             Else
 
             End If
+            SerialPort1.PortName = getSelectedCOM()
         Catch ex As Exception
 
         End Try

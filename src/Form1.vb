@@ -6,6 +6,10 @@ Partial Public Class Form1
 
     Friend WithEvents SerialPort1 As System.IO.Ports.SerialPort
 
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        GetSerialPortNames()
+    End Sub
+
     ''' <summary>
     ''' params(0) is the message and params(1) the device number, which names the file under "logs"
     ''' relative to the working directory.

@@ -39,6 +39,12 @@ Public Class Host
         Next
     End Sub
 
+    ''' <summary>Clicks a button as a user would: on its own tab page, which PerformClick needs.</summary>
+    Public Sub Click(ByVal button As Button)
+        Form.TabControl1.SelectedTab = CType(button.Parent, TabPage)
+        button.PerformClick()
+    End Sub
+
     ''' <summary>Lets queued calls (BeginInvoke) and background writers finish.</summary>
     Public Sub Settle(Optional ByVal ms As Integer = 300)
         Dim until = DateTime.Now.AddMilliseconds(ms)
