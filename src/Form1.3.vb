@@ -265,6 +265,27 @@ Partial Public Class Form1
 
     End Sub
 
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
+        Dim inc As Integer
+        Dim command As String
+        Dim tt As String
+        inc = Label17.Text
+        ' "0,0" starts the download; the device echoes it as "$OK:DLREC=0,0".
+        command = "$WP+DLREC+" + CStr(inc) + "=" + TextBox22.Text + ",0,0"
+        tt = "Datenlogger auslesen"
+        Try
+            SerialPort1.Write(command + vbCr)
+            inc = inc + 1
+            Label17.Text = inc
+            AppendGridView(DataGridView2, command, tt, "", "1")
+            ' Enabled again by the "$MSG:Download" reply at the end of the download.
+            ChangeButton(Button5, False)
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
     End Sub

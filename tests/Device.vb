@@ -10,6 +10,11 @@ Imports System.Threading
 ''' ../shared/host.md says.
 ''' </summary>
 Public Class Device
+    ''' <summary>Position records as the device sends them: 9 fields, the 3rd and 4th longitude and latitude.</summary>
+    Public Shared ReadOnly Records() As String = {
+        "1000000002,20261201100000,8.6821,50.1109,42,90,1,0,0",
+        "1000000002,20261201100100,8.6900,50.1200,38,95,1,0,0",
+        "1000000002,20261201100200,8.7012,50.1302,51,80,1,0,0"}
     Private Shared ReadOnly Received As New StringBuilder()
     Private Shared ReadOnly Writer As New FileStream("/tmp/tk-device", FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
     Private Shared ReadOnly Reader As Thread = StartReader()
@@ -61,9 +66,13 @@ Public Class Device
         Return NextCommand()
     End Function
 
-    ''' <summary>Writes the lines (each ended by CR LF) and raises the port's DataReceived.</summary>
+    ''' <summary>
+    ''' Writes the lines and raises the port's DataReceived. The device ends its lines with CR LF,
+    ''' which on Windows is the Environment.NewLine that the handler splits on; under Mono that is
+    ''' LF, so the lines end with Environment.NewLine to reach the handler whole, as on Windows.
+    ''' </summary>
     Public Shared Sub Reply(ByVal host As Host, ByVal ParamArray lines() As String)
-        Dim bytes = Encoding.ASCII.GetBytes(String.Join(vbCrLf, lines) & vbCrLf)
+        Dim bytes = Encoding.ASCII.GetBytes(String.Join(Environment.NewLine, lines) & Environment.NewLine)
         Writer.Write(bytes, 0, bytes.Length)
         Writer.Flush()
         Thread.Sleep(200)

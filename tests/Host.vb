@@ -4,8 +4,8 @@ Imports TK5000_SPT10_Datalogger_Reader
 
 ''' <summary>
 ''' A shown Form1, driven as ../shared/host.md says: every modal box that the form opens is read
-''' (caption and text) and answered from a Timer on the test's thread; a file dialog is handed
-''' to FileDialog.
+''' (caption and text) and answered from a Timer on the test's thread, and so is a file dialog
+''' (SaveAs).
 ''' </summary>
 Public Class Host
     Implements IDisposable
@@ -13,7 +13,7 @@ Public Class Host
     Public ReadOnly Form As New Form1()
     Public ReadOnly Boxes As New List(Of String)
     Public Answer As DialogResult = DialogResult.OK
-    Public FileDialog As Action(Of Form)
+    Private FileDialog As Action(Of Form)
     Private ReadOnly Ticker As New Timer() With {.Interval = 50}
 
     Public Sub New()
@@ -37,6 +37,18 @@ Public Class Host
             End If
             Exit For
         Next
+    End Sub
+
+    ''' <summary>Answers the next file dialog: "Save" under the path given, or "Cancel" for Nothing.</summary>
+    Public Sub SaveAs(ByVal path As String)
+        FileDialog = Sub(dialog)
+                         FileDialog = Nothing
+                         Dim controls = dialog.Controls.Cast(Of Control)()
+                         If path IsNot Nothing Then
+                             controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                         End If
+                         controls.OfType(Of Button)().First(Function(b) b.Text = If(path Is Nothing, "Cancel", "Save")).PerformClick()
+                     End Sub
     End Sub
 
     ''' <summary>Clicks a button as a user would: on its own tab page, which PerformClick needs.</summary>

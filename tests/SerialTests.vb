@@ -68,16 +68,14 @@ Public Class SerialTests
             Assert.Equal("4.1V", host.Form.TextBox14.Text)
             Assert.Equal("Aktiv", host.Form.TextBox15.Text)
 
-            Dim first = "1000000002,20261201100000,8.6821,50.1109,42,90,1,0,0"
-            Dim second = "1000000002,20261201100100,8.6900,50.1200,38,95,1,0,0"
-            Device.Reply(host, first, second)
+            Device.Reply(host, Device.Records(0), Device.Records(1))
             Dim grid = host.Form.DataGridView1
             Assert.Equal("8.6821", grid.Rows(0).Cells(3).Value)
             Assert.Equal("50.1200", grid.Rows(1).Cells(4).Value)
             Assert.Equal(grid.Rows.Count.ToString(), host.Form.TextBox6.Text)
             Dim log = File.ReadAllText("logs/datalogger.log")
-            Assert.Contains(first, log)
-            Assert.Contains(second, log)
+            Assert.Contains(Device.Records(0), log)
+            Assert.Contains(Device.Records(1), log)
         End Using
     End Sub
 End Class
