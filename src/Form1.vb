@@ -8,6 +8,8 @@ Partial Public Class Form1
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         GetSerialPortNames()
+        WebBrowser1.Navigate(Path.Combine(Application.StartupPath, "map.html"))
+        WebBrowser2.Navigate(Path.Combine(Application.StartupPath, "map.html"))
     End Sub
 
     ''' <summary>
