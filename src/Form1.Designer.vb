@@ -187,7 +187,6 @@ Partial Class Form1
         Me.ComboBox20.Location = New System.Drawing.Point(150, 12)
         Me.ComboBox20.Name = "ComboBox20"
         Me.ComboBox20.Size = New System.Drawing.Size(150, 21)
-        Me.ComboBox20.Items.AddRange(New Object() {})
         '
         'Label2
         '
