@@ -212,16 +212,20 @@ Partial Public Class Form1
         kommando = "$WP+UNCFG+" & befehlsnummer & "=" & TextBox22.Text & "," & TextBox24.Text & "," & TextBox22.Text & ","
 
         ' The port is opened only when it is closed. Opening it again while it is open would
-        ' throw.
-        If SerialPort1.IsOpen Then
-        Else
-            SerialPort1.Open()
-        End If
-        SerialPort1.Write(kommando & vbCr)
-        AppendGridView(DataGridView2, kommando, "Kennung für GPRS / Portalmodus setzen", befehlsnummer, "1")
-        ' The counter is stored only after Write succeeds, so a failed send does not use up a
-        ' number.
-        Label17.Text = befehlsnummer
+        ' throw; a port that cannot be opened is only shown to the user.
+        Try
+            If SerialPort1.IsOpen Then
+            Else
+                SerialPort1.Open()
+            End If
+            SerialPort1.Write(kommando & vbCr)
+            AppendGridView(DataGridView2, kommando, "Kennung für GPRS / Portalmodus setzen", befehlsnummer, "1")
+            ' The counter is stored only after Write succeeds, so a failed send does not use up a
+            ' number.
+            Label17.Text = befehlsnummer
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString)
+        End Try
 
 
     End Sub
@@ -245,21 +249,38 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Button31_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button31.Click
-        ' The port must already be open, because SerialPort.Write throws when it is closed. The
-        ' four power-saving buttons differ only in the mode digit, 0 to 3.
-        SerialPort1.Write("$WP+PSM=" & TextBox22.Text & ",0,120,1,0" & vbCr)
+        ' The port must already be open, because SerialPort.Write throws when it is closed; the
+        ' failure is only shown to the user. The four power-saving buttons differ only in the
+        ' mode digit, 0 to 3.
+        Try
+            SerialPort1.Write("$WP+PSM=" & TextBox22.Text & ",0,120,1,0" & vbCr)
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString)
+        End Try
     End Sub
 
     Private Sub Button30_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button30.Click
-        SerialPort1.Write("$WP+PSM=" & TextBox22.Text & ",1,120,1,0" & vbCr)
+        Try
+            SerialPort1.Write("$WP+PSM=" & TextBox22.Text & ",1,120,1,0" & vbCr)
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString)
+        End Try
     End Sub
 
     Private Sub Button25_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button25.Click
-        SerialPort1.Write("$WP+PSM=" & TextBox22.Text & ",2,120,1,0" & vbCr)
+        Try
+            SerialPort1.Write("$WP+PSM=" & TextBox22.Text & ",2,120,1,0" & vbCr)
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString)
+        End Try
     End Sub
 
     Private Sub Button29_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button29.Click
-        SerialPort1.Write("$WP+PSM=" & TextBox22.Text & ",3,120,1,0" & vbCr)
+        Try
+            SerialPort1.Write("$WP+PSM=" & TextBox22.Text & ",3,120,1,0" & vbCr)
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString)
+        End Try
     End Sub
 
     Private Sub Button32_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

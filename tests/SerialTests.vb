@@ -17,6 +17,9 @@ Public Class SerialTests
             host.Form.ComboBox20.SelectedItem = other
             Assert.False(host.Form.SerialPort1.IsOpen)
             Assert.Equal(other, host.Form.SerialPort1.PortName)
+            ' A power-saving mode chosen while the port is closed is refused with a message.
+            host.Click(host.Form.Button31)
+            Assert.Single(host.Boxes)
         End Using
     End Sub
 
@@ -55,6 +58,11 @@ Public Class SerialTests
                 Assert.Equal(CStr(c(2)), f.Label17.Text)
             Next
             Assert.Empty(host.Boxes)
+            ' A listed port that is gone by now (the tracker unplugged) is refused with a message.
+            f.ComboBox20.Items.Add("/dev/ttyUSB8")
+            f.ComboBox20.SelectedItem = "/dev/ttyUSB8"
+            host.Click(f.Button22)
+            Assert.Single(host.Boxes)
         End Using
     End Sub
 
