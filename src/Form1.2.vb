@@ -409,9 +409,9 @@ Partial Public Class Form1
                             writer.WriteStartElement("Document")
 
                             ' Row count comes from TextBox6. With "100" the loop writes rows 0 to
-                            ' 98, which is 99 placemarks. Non-numeric text throws before the first
-                            ' row.
-                            For i As Integer = 0 To CInt(TextBox6.Text - 2)
+                            ' 98, which is 99 placemarks. Empty text, left by a download without
+                            ' records, writes no rows.
+                            For i As Integer = 0 To CInt(Val(TextBox6.Text) - 2)
                                 ' A failing row only shows its index, and the loop continues with
                                 ' the next row.
                                 Try

@@ -98,9 +98,9 @@ Partial Public Class Form1
                 xmlWriter__1.WriteStartElement("Document")
 
                 ' For a count of n in TextBox6, this exports rows 0 to n-2, which is n-1
-                ' placemarks. For example, "5" gives rows 0 to 3. A "0" gives no iterations and an
-                ' empty Document, while empty text fails the numeric conversion.
-                For i = 0 To TextBox6.Text - 2
+                ' placemarks. For example, "5" gives rows 0 to 3. A "0", or empty text before any
+                ' download, gives no iterations and an empty Document.
+                For i = 0 To Val(TextBox6.Text) - 2
                     Try
                         xmlWriter__1.WriteStartElement("Placemark")
                         xmlWriter__1.WriteElementString("name", i)

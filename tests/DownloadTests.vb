@@ -45,12 +45,28 @@ Public Class DownloadTests
             host.Click(host.Form.Button17)
             Assert.Equal({"Warnung|Bitte laden Sie zunächst Daten vom Datenlogger herunter, indem Sie auf den Button Auslesen klicken"}, host.Boxes)
             Assert.False(File.Exists(kml))
+            ' Saved with no rows: an empty Document, then the same warning.
+            host.Boxes.Clear()
+            host.SaveAs(kml)
+            host.Click(host.Form.Button17)
+            Assert.Equal({"Warnung|Bitte laden Sie zunächst Daten vom Datenlogger herunter, indem Sie auf den Button Auslesen klicken"}, host.Boxes)
+            Assert.Empty(Coordinates(kml))
+            ' The end of a download that brought no records exports the same way.
+            host.Boxes.Clear()
+            File.Delete(kml)
+            host.Answer = DialogResult.Yes
+            host.SaveAs(kml)
+            host.Form.txt_out("$MSG:Download")
+            Assert.Equal("Ladevorgang erfolgreich!", host.Boxes.Single().Split("|"c)(0))
+            Assert.Empty(Coordinates(kml))
 
             Device.Connect(host)
             Device.Reply(host, Device.Records(0), Device.Records(1))
+            File.Delete(kml)
             host.SaveAs(kml)
             host.Click(host.Form.Button17)
             Assert.Equal({"8.6821,50.1109,0", "8.6900,50.1200,0"}, Coordinates(kml))
         End Using
     End Sub
+
 End Class
