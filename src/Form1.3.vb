@@ -16,6 +16,8 @@ Partial Public Class Form1
     Friend WithEvents ComboBox2 As System.Windows.Forms.ComboBox
     Friend WithEvents ComboBox1 As System.Windows.Forms.ComboBox
     Friend WithEvents ComboBox20 As System.Windows.Forms.ComboBox
+    ' The end of the last read that had no line end yet; it starts the next read.
+    Private dataRest As String = ""
 
     ''' <summary>
     ''' SerialPort raises DataReceived on a worker thread, so every control update below goes
@@ -29,9 +31,12 @@ Partial Public Class Form1
             ' is already there.
             Thread.Sleep(5)
             Dim data As String
-            data = SerialPort1.ReadExisting
-            ' NewLine only affects ReadLine and WriteLine; ReadExisting is split on CR LF here.
-            Dim words() As String = data.Split(New String() {Environment.NewLine}, StringSplitOptions.None)
+            data = dataRest & SerialPort1.ReadExisting
+            ' NewLine only affects ReadLine and WriteLine; ReadExisting is split on CR LF, CR or LF
+            ' here. The last piece has no line end yet and waits for the rest of its line.
+            Dim words() As String = data.Split(New String() {vbCrLf, vbCr, vbLf}, StringSplitOptions.None)
+            dataRest = words(words.Count - 1)
+            words(words.Count - 1) = ""
 
             Dim i As Integer
             Dim fields() As String

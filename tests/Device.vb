@@ -66,13 +66,14 @@ Public Class Device
         Return NextCommand()
     End Function
 
-    ''' <summary>
-    ''' Writes the lines and raises the port's DataReceived. The device ends its lines with CR LF,
-    ''' which on Windows is the Environment.NewLine that the handler splits on; under Mono that is
-    ''' LF, so the lines end with Environment.NewLine to reach the handler whole, as on Windows.
-    ''' </summary>
+    ''' <summary>Writes the lines, each ended with CR LF as the device ends them, and raises DataReceived.</summary>
     Public Shared Sub Reply(ByVal host As Host, ByVal ParamArray lines() As String)
-        Dim bytes = Encoding.ASCII.GetBytes(String.Join(Environment.NewLine, lines) & Environment.NewLine)
+        Send(host, String.Join(vbCrLf, lines) & vbCrLf)
+    End Sub
+
+    ''' <summary>Writes the text as it is and raises the port's DataReceived.</summary>
+    Public Shared Sub Send(ByVal host As Host, ByVal text As String)
+        Dim bytes = Encoding.ASCII.GetBytes(text)
         Writer.Write(bytes, 0, bytes.Length)
         Writer.Flush()
         Thread.Sleep(200)

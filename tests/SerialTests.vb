@@ -84,6 +84,12 @@ Public Class SerialTests
             Dim log = File.ReadAllText("logs/datalogger.log")
             Assert.Contains(Device.Records(0), log)
             Assert.Contains(Device.Records(1), log)
+
+            ' A record that reaches the port in two pieces, and lines ended with CR alone, are read whole.
+            Device.Send(host, Device.Records(2).Substring(0, 20))
+            Device.Send(host, Device.Records(2).Substring(20) & vbCr & Device.Records(0) & vbCr)
+            Assert.Equal("8.7012", grid.Rows(2).Cells(3).Value)
+            Assert.Equal("50.1109", grid.Rows(3).Cells(4).Value)
         End Using
     End Sub
 End Class
