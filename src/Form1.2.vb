@@ -412,8 +412,8 @@ Partial Public Class Form1
                             ' 98, which is 99 placemarks. Empty text, left by a download without
                             ' records, writes no rows.
                             For i As Integer = 0 To CInt(Val(TextBox6.Text) - 2)
-                                ' A failing row only shows its index, and the loop continues with
-                                ' the next row.
+                                ' A failing row only shows its index and closes its Placemark, and
+                                ' the loop continues with the next row.
                                 Try
                                     writer.WriteStartElement("Placemark")
                                     writer.WriteElementString("name", i)
@@ -425,6 +425,7 @@ Partial Public Class Form1
                                     writer.WriteEndElement() ' Point
                                     writer.WriteEndElement() ' Placemark
                                 Catch ex As Exception
+                                    writer.WriteEndElement() ' Placemark
                                     MsgBox(i)
                                 End Try
                             Next

@@ -114,7 +114,9 @@ Partial Public Class Form1
                         xmlWriter__1.WriteEndElement()
                         xmlWriter__1.WriteEndElement()
                     Catch ex As Exception
-                        ' A row that throws shows its index and the loop moves on to the next row.
+                        ' A row that throws (a row deleted from the grid) closes its Placemark,
+                        ' shows its index, and the loop moves on to the next row.
+                        xmlWriter__1.WriteEndElement()
                         MsgBox(i)
                     End Try
 

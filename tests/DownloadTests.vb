@@ -69,4 +69,24 @@ Public Class DownloadTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub RowsDeletedBeforeTheExportLeaveEachPlacemarkWhole()
+        Dim kml = Path.GetFullPath("deleted.kml")
+        Using host As New Host()
+            Device.Connect(host)
+            Device.Reply(host, Device.Records)
+            host.Form.DataGridView1.Rows.RemoveAt(0)
+            host.Form.DataGridView1.Rows.RemoveAt(0)
+            host.Answer = DialogResult.Yes
+            For Each export In {"download", "Button17"}
+                host.Boxes.Clear()
+                File.Delete(kml)
+                host.SaveAs(kml)
+                If export = "download" Then Device.Reply(host, "$MSG:Download beendet") Else host.Click(host.Form.Button17)
+                Assert.Contains(host.Boxes, Function(b) b.EndsWith("|2"))
+                Dim document = XDocument.Load(kml)
+                Assert.All(document.Descendants("Placemark").Concat(document.Descendants("time")), Sub(e) Assert.Equal("Document", e.Parent.Name.LocalName))
+            Next
+        End Using
+    End Sub
 End Class
