@@ -87,11 +87,11 @@ Partial Public Class Form1
                 Try
 
                     ' In RMC, field 3 is latitude and field 5 is longitude (ddmm.mmmm /
-                    ' dddmm.mmmm). Here field 5 goes into LatMult and field 3 into LonMult. The
-                    ' "," replacement relies on the implicit conversion running under a culture
-                    ' with a decimal comma.
-                    Dim LatMult As Single = s.Split(",")(5).Replace(".", ",")
-                    Dim LonMult As Single = s.Split(",")(3).Replace(".", ",")
+                    ' dddmm.mmmm). Here field 5 goes into LatMult and field 3 into LonMult. Both
+                    ' are read with the invariant culture, whose decimal point NMEA uses, under
+                    ' any user culture.
+                    Dim LatMult As Single = Single.Parse(s.Split(",")(5), System.Globalization.CultureInfo.InvariantCulture)
+                    Dim LonMult As Single = Single.Parse(s.Split(",")(3), System.Globalization.CultureInfo.InvariantCulture)
 
 
                     ' Degrees are the integer part of value/100. Example: "5230.1234" gives
@@ -141,8 +141,8 @@ Partial Public Class Form1
 
                     Dim Speed As String = s.Split(",")(5).Replace(".", ",")
 
-                    Dim LatMult As Single = s.Split(",")(5).Replace(".", ",")
-                    Dim LonMult As Single = s.Split(",")(3).Replace(".", ",")
+                    Dim LatMult As Single = Single.Parse(s.Split(",")(5), System.Globalization.CultureInfo.InvariantCulture)
+                    Dim LonMult As Single = Single.Parse(s.Split(",")(3), System.Globalization.CultureInfo.InvariantCulture)
 
 
                     Dim MultMinLat As Single = Math.Floor(LonMult / 100)

@@ -130,6 +130,15 @@ Public Class ReplyTests
             Assert.Equal("$GNRMC 123519", host.Form.DataGridView3.Rows(0).Cells(1).Value)
             host.Settle()
             Assert.Contains("," & sentence & ";", File.ReadAllText("logs/nmea.log"))
+            ' Under a culture with a decimal point the position is read as well: the one failure
+            ' left is the map page, which Mono cannot show.
+            Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+            Try
+                Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-CH")
+                Assert.Contains("System.NullReferenceException", Boxes(host, sentence).Single())
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = culture
+            End Try
         End Using
     End Sub
 End Class
