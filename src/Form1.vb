@@ -25,6 +25,7 @@ Partial Public Class Form1
         Dim nr As String = params(1)
         logStream = New System.IO.FileStream("logs/" & nr, FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite)
         Dim logWriter As StreamWriter = New StreamWriter(logStream)
+        logWriter.Close()
         logStream = New System.IO.FileStream("logs/" & nr, FileMode.Append, FileAccess.Write, FileShare.ReadWrite)
         logWriter = New StreamWriter(logStream)
 

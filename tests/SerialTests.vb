@@ -84,6 +84,9 @@ Public Class SerialTests
             Dim log = File.ReadAllText("logs/datalogger.log")
             Assert.Contains(Device.Records(0), log)
             Assert.Contains(Device.Records(1), log)
+            ' The log file is closed again after each entry.
+            Using exclusive As New FileStream("logs/datalogger.log", FileMode.Open, FileAccess.Read, FileShare.None)
+            End Using
 
             ' A record that reaches the port in two pieces, and lines ended with CR alone, are read whole.
             Device.Send(host, Device.Records(2).Substring(0, 20))
