@@ -296,7 +296,8 @@ Partial Public Class Form1
                 End If
 
 
-                MessageBox.Show(message3)
+                ' Mode 0 has shown its own box, and a mode above 9 has no text.
+                If message3 <> "" Then MessageBox.Show(message3)
 
             ElseIf s.StartsWith("$MSG:GSMINFO+") Then
 

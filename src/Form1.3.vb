@@ -229,7 +229,7 @@ Partial Public Class Form1
             AppendGridView(DataGridView2, command, tt, "", "1")
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.ToString)
         End Try
 
     End Sub
@@ -247,7 +247,7 @@ Partial Public Class Form1
             Label17.Text = inc
             AppendGridView(DataGridView2, command, tt, "", "1")
         Catch ex As Exception
-
+            MessageBox.Show(ex.ToString)
         End Try
 
     End Sub
@@ -265,7 +265,7 @@ Partial Public Class Form1
             Label17.Text = inc
             AppendGridView(DataGridView2, command, tt, "", "1")
         Catch ex As Exception
-
+            MessageBox.Show(ex.ToString)
         End Try
 
     End Sub
@@ -286,7 +286,7 @@ Partial Public Class Form1
             ' Enabled again by the "$MSG:Download" reply at the end of the download.
             ChangeButton(Button5, False)
         Catch ex As Exception
-
+            MessageBox.Show(ex.ToString)
         End Try
 
     End Sub

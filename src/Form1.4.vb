@@ -167,6 +167,7 @@ Partial Public Class Form1
                 Label17.Text = CmdIndex
                 AppendGridView(DataGridView2, Command, CmdText, "", "1")
             Catch ex As Exception
+                MessageBox.Show(ex.ToString)
             End Try
         End If
     End Sub
@@ -184,6 +185,7 @@ Partial Public Class Form1
             Label17.Text = CmdIndex
             AppendGridView(DataGridView2, Command, CmdText, "", "1")
         Catch ex As Exception
+            MessageBox.Show(ex.ToString)
         End Try
     End Sub
 
@@ -198,6 +200,7 @@ Partial Public Class Form1
             Label17.Text = CmdIndex
             AppendGridView(DataGridView2, Command, CmdText, "", "1")
         Catch ex As Exception
+            MessageBox.Show(ex.ToString)
         End Try
     End Sub
 
@@ -211,6 +214,7 @@ Partial Public Class Form1
             Label17.Text = CmdIndex
             AppendGridView(DataGridView2, Command, CmdText, "", "1")
         Catch ex As Exception
+            MessageBox.Show(ex.ToString)
         End Try
     End Sub
 
@@ -277,6 +281,7 @@ Partial Public Class Form1
             Label17.Text = CmdIndex
             AppendGridView(DataGridView2, Command, CmdText, "", "1")
         Catch ex As Exception
+            MessageBox.Show(ex.ToString)
         End Try
     End Sub
 
@@ -359,7 +364,7 @@ Partial Public Class Form1
             AppendGridView(DataGridView2, Command, CmdText, "", "1")
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.ToString)
         End Try
     End Sub
 
