@@ -309,7 +309,7 @@ Partial Public Class Form1
         Try
             ' Here the counter is incremented before it goes into the command, so this command
             ' carries the label value plus one. The other $WP handlers send the current value and
-            ' increment afterwards.
+            ' increment afterwards, so the label is left one past this number for them.
             CmdIndex = CInt(Label17.Text) + 1
             DeviceCmd = "$WP+TEST+" & CmdIndex & "=" & TextBox22.Text & ""
 
@@ -323,7 +323,7 @@ Partial Public Class Form1
             ' These two handlers log the counter in the third column, while the other senders pass
             ' an empty string.
             AppendGridView(DataGridView2, DeviceCmd, "Diagnose (Akkupannung, GSM)", CmdIndex, "1")
-            Label17.Text = CmdIndex
+            Label17.Text = CmdIndex + 1
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         End Try
@@ -342,7 +342,7 @@ Partial Public Class Form1
 
             SerialPort1.Write(DeviceCmd & Chr(13))
             AppendGridView(DataGridView2, DeviceCmd, "Detaildiagnose GSM", CmdIndex, "1")
-            Label17.Text = CmdIndex
+            Label17.Text = CmdIndex + 1
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         End Try

@@ -17,7 +17,7 @@ Public Class DownloadTests
             host.Form.TextBox22.Text = "1234"
             Device.Connect(host)
             host.Click(host.Form.Button5)
-            Assert.Equal("$WP+DLREC+1=1234,0,0" & vbCr, Device.NextCommand())
+            Assert.Equal("$WP+DLREC+2=1234,0,0" & vbCr, Device.NextCommand())
             Assert.False(host.Form.Button5.Enabled)
 
             Dim started = DateTime.Now.AddSeconds(-1)

@@ -12,7 +12,7 @@ Public Class SerialTests
             Assert.Equal("$WP+TEST+1=0000" & vbCr, Device.Connect(host))
             Assert.Equal("An Gerät", host.Form.DataGridView2.Rows(0).Cells(1).Value)
             Assert.Equal("$WP+TEST+1=0000", host.Form.DataGridView2.Rows(0).Cells(4).Value)
-            Assert.Equal("1", host.Form.Label17.Text)
+            Assert.Equal("2", host.Form.Label17.Text)
             Dim other = host.Form.ComboBox20.Items.Cast(Of String)().First(Function(p) p <> "/dev/ttyUSB9")
             host.Form.ComboBox20.SelectedItem = other
             Assert.False(host.Form.SerialPort1.IsOpen)
@@ -37,21 +37,21 @@ Public Class SerialTests
             f.ComboBox20.SelectedItem = "/dev/ttyUSB9"
             Device.Clear()
             Dim expected = New Object()() {
-                New Object() {f.Button11, "$WP+GSMINFO+1=1234", "1"},
-                New Object() {f.Button1, "$WP+REC+1=1234,3,60,100,0,0,30", "2"},
-                New Object() {f.Button2, "$WP+REC+2=1234,0,5,0,0,1,0", "3"},
-                New Object() {f.Button3, "$WP+DLREC+3=1234,?", "4"},
-                New Object() {f.Button19, "$WP+SETEVT+4=1234,2,?", "5"},
-                New Object() {f.Button20, "$WP+CLEVT+5=1234,2", "6"},
-                New Object() {f.Button21, "$WP+CLEVT+6=1234,255", "7"},
-                New Object() {f.Button22, "$WP+UNCFG+8=1234,4711,1234,", "8"},
-                New Object() {f.Button23, "$WP+NMEA+8=1234,1", "9"},
-                New Object() {f.Button24, "$WP+NMEA+9=1234,0", "10"},
-                New Object() {f.Button28, "$WP+UNCFG+10=1234,?", "10"},
-                New Object() {f.Button31, "$WP+PSM=1234,0,120,1,0", "10"},
-                New Object() {f.Button30, "$WP+PSM=1234,1,120,1,0", "10"},
-                New Object() {f.Button25, "$WP+PSM=1234,2,120,1,0", "10"},
-                New Object() {f.Button29, "$WP+PSM=1234,3,120,1,0", "10"}}
+                New Object() {f.Button11, "$WP+GSMINFO+1=1234", "2"},
+                New Object() {f.Button1, "$WP+REC+2=1234,3,60,100,0,0,30", "3"},
+                New Object() {f.Button2, "$WP+REC+3=1234,0,5,0,0,1,0", "4"},
+                New Object() {f.Button3, "$WP+DLREC+4=1234,?", "5"},
+                New Object() {f.Button19, "$WP+SETEVT+5=1234,2,?", "6"},
+                New Object() {f.Button20, "$WP+CLEVT+6=1234,2", "7"},
+                New Object() {f.Button21, "$WP+CLEVT+7=1234,255", "8"},
+                New Object() {f.Button22, "$WP+UNCFG+9=1234,4711,1234,", "9"},
+                New Object() {f.Button23, "$WP+NMEA+9=1234,1", "10"},
+                New Object() {f.Button24, "$WP+NMEA+10=1234,0", "11"},
+                New Object() {f.Button28, "$WP+UNCFG+11=1234,?", "11"},
+                New Object() {f.Button31, "$WP+PSM=1234,0,120,1,0", "11"},
+                New Object() {f.Button30, "$WP+PSM=1234,1,120,1,0", "11"},
+                New Object() {f.Button25, "$WP+PSM=1234,2,120,1,0", "11"},
+                New Object() {f.Button29, "$WP+PSM=1234,3,120,1,0", "11"}}
             For Each c In expected
                 host.Click(CType(c(0), Button))
                 Assert.Equal(CStr(c(1)) & vbCr, Device.NextCommand())
