@@ -87,34 +87,32 @@ Partial Public Class Form1
                 Try
 
                     ' In RMC, field 3 is latitude and field 5 is longitude (ddmm.mmmm /
-                    ' dddmm.mmmm). Here field 5 goes into LatMult and field 3 into LonMult. Both
-                    ' are read with the invariant culture, whose decimal point NMEA uses, under
-                    ' any user culture.
-                    Dim LatMult As Single = Single.Parse(s.Split(",")(5), System.Globalization.CultureInfo.InvariantCulture)
-                    Dim LonMult As Single = Single.Parse(s.Split(",")(3), System.Globalization.CultureInfo.InvariantCulture)
+                    ' dddmm.mmmm). Both are read with the invariant culture, whose decimal point
+                    ' NMEA uses, under any user culture.
+                    Dim LonMult As Single = Single.Parse(s.Split(",")(5), System.Globalization.CultureInfo.InvariantCulture)
+                    Dim LatMult As Single = Single.Parse(s.Split(",")(3), System.Globalization.CultureInfo.InvariantCulture)
 
 
                     ' Degrees are the integer part of value/100. Example: "5230.1234" gives
                     ' 5230.1234/100 = 52.301234, so 52.
-                    Dim MultMinLat As Single = Math.Floor(LonMult / 100)
-                    Dim MultMinLon As Single = Math.Floor(LatMult / 100)
+                    Dim MultMinLat As Single = Math.Floor(LatMult / 100)
+                    Dim MultMinLon As Single = Math.Floor(LonMult / 100)
 
                     ' This recovers the minutes: (52.301234 - 52) * 100 = 30.1234.
-                    Dim RestLat As Single = Math.Round(((LonMult / 100) - MultMinLat) * 100, 5)
-                    Dim RestLon As Single = Math.Round(((LatMult / 100) - MultMinLon) * 100, 5)
+                    Dim RestLat As Single = Math.Round(((LatMult / 100) - MultMinLat) * 100, 5)
+                    Dim RestLon As Single = Math.Round(((LonMult / 100) - MultMinLon) * 100, 5)
 
                     ' Multiplying by 1.66666/100 approximates division by 60: 30.1234 * 0.0166666
-                    ' ≈ 0.50205, so 52 + 0.50205 = 52.50205 decimal degrees. EndMinLon ends up
-                    ' holding the latitude from field 3, and EndMinLat the longitude from field 5.
-                    Dim EndMinLon As Single = MultMinLat + (Math.Round(((RestLat * 1.66666) / 100), 5))
-                    Dim EndMinLat As Single = MultMinLon + (Math.Round(((RestLon * 1.66666) / 100), 5))
+                    ' ≈ 0.50205, so 52 + 0.50205 = 52.50205 decimal degrees.
+                    Dim EndMinLat As Single = MultMinLat + (Math.Round(((RestLat * 1.66666) / 100), 5))
+                    Dim EndMinLon As Single = MultMinLon + (Math.Round(((RestLon * 1.66666) / 100), 5))
 
 
                     Dim args3 As Object() = New Object(2) {}
                     ' The value is turned back to a dot separator for the script. The first
                     ' argument is the longitude and the second the latitude.
-                    args3(0) = New String(EndMinLat.ToString.Replace(",", ".").ToCharArray)
-                    args3(1) = New String(EndMinLon.ToString.Replace(",", ".").ToCharArray)
+                    args3(0) = EndMinLon.ToString.Replace(",", ".")
+                    args3(1) = EndMinLat.ToString.Replace(",", ".")
                     ' This calls the JavaScript function helloWorld in the page loaded in
                     ' WebBrowser2. If no document is loaded, the exception lands in the inner
                     ' catch below.
@@ -139,25 +137,23 @@ Partial Public Class Form1
                 Try
 
 
-                    Dim Speed As String = s.Split(",")(5).Replace(".", ",")
-
-                    Dim LatMult As Single = Single.Parse(s.Split(",")(5), System.Globalization.CultureInfo.InvariantCulture)
-                    Dim LonMult As Single = Single.Parse(s.Split(",")(3), System.Globalization.CultureInfo.InvariantCulture)
+                    Dim LonMult As Single = Single.Parse(s.Split(",")(5), System.Globalization.CultureInfo.InvariantCulture)
+                    Dim LatMult As Single = Single.Parse(s.Split(",")(3), System.Globalization.CultureInfo.InvariantCulture)
 
 
-                    Dim MultMinLat As Single = Math.Floor(LonMult / 100)
-                    Dim MultMinLon As Single = Math.Floor(LatMult / 100)
+                    Dim MultMinLat As Single = Math.Floor(LatMult / 100)
+                    Dim MultMinLon As Single = Math.Floor(LonMult / 100)
 
-                    Dim RestLat As Single = Math.Round(((LonMult / 100) - MultMinLat) * 100, 5)
-                    Dim RestLon As Single = Math.Round(((LatMult / 100) - MultMinLon) * 100, 5)
+                    Dim RestLat As Single = Math.Round(((LatMult / 100) - MultMinLat) * 100, 5)
+                    Dim RestLon As Single = Math.Round(((LonMult / 100) - MultMinLon) * 100, 5)
 
-                    Dim EndMinLon As Single = MultMinLat + (Math.Round(((RestLat * 1.66666) / 100), 5))
-                    Dim EndMinLat As Single = MultMinLon + (Math.Round(((RestLon * 1.66666) / 100), 5))
+                    Dim EndMinLat As Single = MultMinLat + (Math.Round(((RestLat * 1.66666) / 100), 5))
+                    Dim EndMinLon As Single = MultMinLon + (Math.Round(((RestLon * 1.66666) / 100), 5))
 
 
                     Dim args3 As Object() = New Object(2) {}
-                    args3(0) = New String(EndMinLat.ToString.Replace(",", ".").ToCharArray)
-                    args3(1) = New String(EndMinLon.ToString.Replace(",", ".").ToCharArray)
+                    args3(0) = EndMinLon.ToString.Replace(",", ".")
+                    args3(1) = EndMinLat.ToString.Replace(",", ".")
 
                     WebBrowser2.Document.InvokeScript("helloWorld", args3)
 
