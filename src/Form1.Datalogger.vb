@@ -72,9 +72,9 @@ Partial Public Class Form1
             ' The file is written on its own thread so the serial thread keeps reading; as a
             ' background thread it does not keep the program alive on exit.
             If logfile_content <> "" Then
-                Dim FileWriter As New Thread(AddressOf Me.logfile2)
+                Dim FileWriter As New Thread(AddressOf Me.writeLog)
                 FileWriter.IsBackground = True
-                ' logfile2 gets one object array holding the text and the file name.
+                ' writeLog gets one object array holding the text and the file name.
                 FileWriter.Start(New Object() {logfile_content, "datalogger.log"})
             End If
             logfile_content = ""

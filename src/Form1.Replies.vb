@@ -78,7 +78,7 @@ Partial Public Class Form1
                 ' Each sentence is logged on its own background thread so the UI is not blocked
                 ' and exit is not held up. Write order to nmea.log across threads is not
                 ' guaranteed.
-                Dim thrdSaveData2 As New Thread(AddressOf logfile2)
+                Dim thrdSaveData2 As New Thread(AddressOf writeLog)
                 thrdSaveData2.IsBackground = True
                 thrdSaveData2.Start(New Object() {s, "nmea.log"})
 
@@ -130,7 +130,7 @@ Partial Public Class Form1
 
             ElseIf s.StartsWith("$GPRMC") Then ' Spezielles Format für Deutschland
 
-                Dim thrdSaveData2 As New Thread(AddressOf logfile2)
+                Dim thrdSaveData2 As New Thread(AddressOf writeLog)
                 thrdSaveData2.IsBackground = True
                 thrdSaveData2.Start(New Object() {s, "nmea.log"})
 

@@ -13,20 +13,20 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' params(0) is the message and params(1) the device number, which names the file under "logs"
-    ''' relative to the working directory.
+    ''' params(0) is the message and params(1) the name of the file under "logs", relative to the
+    ''' working directory.
     ''' </summary>
-    Sub logfile2(ByVal params)
+    Sub writeLog(ByVal params)
         If Not System.IO.Directory.Exists("logs") Then
             System.IO.Directory.CreateDirectory("logs")
         End If
         Dim logStream As FileStream
         Dim msg As String = params(0)
-        Dim nr As String = params(1)
-        logStream = New System.IO.FileStream("logs/" & nr, FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite)
+        Dim fileName As String = params(1)
+        logStream = New System.IO.FileStream("logs/" & fileName, FileMode.OpenOrCreate, FileAccess.ReadWrite, FileShare.ReadWrite)
         Dim logWriter As StreamWriter = New StreamWriter(logStream)
         logWriter.Close()
-        logStream = New System.IO.FileStream("logs/" & nr, FileMode.Append, FileAccess.Write, FileShare.ReadWrite)
+        logStream = New System.IO.FileStream("logs/" & fileName, FileMode.Append, FileAccess.Write, FileShare.ReadWrite)
         logWriter = New StreamWriter(logStream)
 
 
@@ -40,24 +40,19 @@ Partial Public Class Form1
     Sub writeSerial(ByVal params)
 
         Try
-            Dim Nr As String
-            Dim data As String
-            Nr = params(1)
-            data = params(2)
-            Dim SerialOpen = SerialPort1.IsOpen
+            Dim command As String
+            command = params(1)
             ' The port is opened on first use and left open afterwards.
             If Not SerialPort1.IsOpen Then
                 SerialPort1.Open()
             End If
 
-            ' The command number goes out terminated by a carriage return.
-            SerialPort1.Write(Nr & vbCr)
+            ' The command goes out terminated by a carriage return.
+            SerialPort1.Write(command & vbCr)
 
         Catch ex As Exception
             ' Open or write failures are only shown to the user, not rethrown.
             MessageBox.Show(ex.ToString)
-        Finally
-
         End Try
     End Sub
 End Class
