@@ -80,8 +80,6 @@ Partial Public Class Form1
 
     Private Sub Button17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button17.Click
 
-        Dim DataTable1 = New DataTable
-
         Dim SaveFileDialog1 As New SaveFileDialog
         SaveFileDialog1.Filter = "KML Datei für Google Earth(*.kml)|*.kml"
         SaveFileDialog1.FilterIndex = 2

@@ -39,7 +39,6 @@ Partial Public Class Form1
             words(words.Count - 1) = ""
 
             Dim i As Integer
-            Dim fields() As String
             Dim logfile_content As String
             logfile_content = ""
             For i = 0 To words.Count - 1
@@ -51,13 +50,7 @@ Partial Public Class Form1
                             ' Only the first nine fields go to the log, so a tenth field never
                             ' reaches the file.
                             logfile_content = logfile_content + words(i).Split(",")(0) + "," + words(i).Split(",")(1) + "," + words(i).Split(",")(2) + "," + words(i).Split(",")(3) + "," + words(i).Split(",")(4) + "," + words(i).Split(",")(5) + "," + words(i).Split(",")(6) + "," + words(i).Split(",")(7) + "," + words(i).Split(",")(8) + vbNewLine
-                            If words(i).Split(",")(0) <> "1000000001" Then
-                                fields = {i, words(i).Split(",")(0), words(i).Split(",")(1), words(i).Split(",")(2), words(i).Split(",")(3), words(i).Split(",")(4), words(i).Split(",")(5), words(i).Split(",")(6), words(i).Split(",")(7), words(i).Split(",")(8)}
-                                AppendGridView(DataGridView1, words(i), "", "", "1")
-                            Else
-                                fields = {i, words(i).Split(",")(0), words(i).Split(",")(1), words(i).Split(",")(2), words(i).Split(",")(3), words(i).Split(",")(4), words(i).Split(",")(5), words(i).Split(",")(6), words(i).Split(",")(7), words(i).Split(",")(8)}
-                                AppendGridView(DataGridView1, words(i), "", "", "1")
-                            End If
+                            AppendGridView(DataGridView1, words(i), "", "", "1")
                         ElseIf words(i).StartsWith("Wonde") Then
                             ' BeginInvoke queues txt_out on the UI thread without waiting, so the
                             ' serial thread is not held by the UI.

@@ -389,8 +389,6 @@ Partial Public Class Form1
                     saveFileDialog1.FilterIndex = 2
 
 
-                    Dim DT As DataTable = New DataTable
-
 
                     If saveFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                         ' The start time is taken after the dialog closes, so the "time" element
