@@ -90,31 +90,31 @@ Partial Public Class Form1
                 .Indent = True
             End With
             Dim i As Integer
-            Using xmlWriter__1 As XmlWriter = XmlWriter.Create(SaveFileDialog1.FileName, xmlSettings)
-                xmlWriter__1.WriteStartDocument()
-                xmlWriter__1.WriteStartElement("kml")
-                xmlWriter__1.WriteStartElement("Document")
+            Using writer As XmlWriter = XmlWriter.Create(SaveFileDialog1.FileName, xmlSettings)
+                writer.WriteStartDocument()
+                writer.WriteStartElement("kml")
+                writer.WriteStartElement("Document")
 
                 ' For a count of n in TextBox6, this exports rows 0 to n-2, which is n-1
                 ' placemarks. For example, "5" gives rows 0 to 3. A "0", or empty text before any
                 ' download, gives no iterations and an empty Document.
                 For i = 0 To Val(TextBox6.Text) - 2
                     Try
-                        xmlWriter__1.WriteStartElement("Placemark")
-                        xmlWriter__1.WriteElementString("name", i)
+                        writer.WriteStartElement("Placemark")
+                        writer.WriteElementString("name", i)
                         ' The description combines cell 2 with cell 5, and " kmh" is appended as
                         ' the speed unit.
-                        xmlWriter__1.WriteElementString("description", DataGridView1.Rows(i).Cells(2).Value & " / " & DataGridView1.Rows(i).Cells(5).Value & " kmh")
-                        xmlWriter__1.WriteStartElement("Point")
+                        writer.WriteElementString("description", DataGridView1.Rows(i).Cells(2).Value & " / " & DataGridView1.Rows(i).Cells(5).Value & " kmh")
+                        writer.WriteStartElement("Point")
                         ' KML reads coordinates as longitude,latitude,altitude, so cell 3 must
                         ' hold longitude and cell 4 latitude. The trailing 0 is the altitude.
-                        xmlWriter__1.WriteElementString("coordinates", DataGridView1.Rows(i).Cells(3).Value & "," & DataGridView1.Rows(i).Cells(4).Value & ",0")
-                        xmlWriter__1.WriteEndElement()
-                        xmlWriter__1.WriteEndElement()
+                        writer.WriteElementString("coordinates", DataGridView1.Rows(i).Cells(3).Value & "," & DataGridView1.Rows(i).Cells(4).Value & ",0")
+                        writer.WriteEndElement()
+                        writer.WriteEndElement()
                     Catch ex As Exception
                         ' A row that throws (a row deleted from the grid) closes its Placemark,
                         ' shows its index, and the loop moves on to the next row.
-                        xmlWriter__1.WriteEndElement()
+                        writer.WriteEndElement()
                         MsgBox(i)
                     End Try
 
@@ -122,10 +122,10 @@ Partial Public Class Form1
                 Dim tEnd As DateTime = DateTime.Now
                 ' The export start and end times go in after all placemarks, formatted with the
                 ' current culture.
-                xmlWriter__1.WriteElementString("time", tStart & " - " & tEnd)
-                xmlWriter__1.WriteEndElement()
-                xmlWriter__1.WriteEndElement()
-                xmlWriter__1.WriteEndDocument()
+                writer.WriteElementString("time", tStart & " - " & tEnd)
+                writer.WriteEndElement()
+                writer.WriteEndElement()
+                writer.WriteEndDocument()
             End Using
         End If
         ' This check runs only after the dialog and any export have finished, so it warns but does
@@ -158,7 +158,7 @@ Partial Public Class Form1
             Dim CmdText As String = "Setze Geozaun ID " & ComboBox15.SelectedItem
             Try
                 ' Every device command is terminated by a single carriage return and no line feed.
-                SerialPort1.Write(Command & Chr(13))
+                SerialPort1.Write(Command & vbCr)
                 ' The counter advances only after Write returns without throwing. If the write
                 ' fails, nothing is logged and the same number is reused next time.
                 CmdIndex = CmdIndex + 1
@@ -178,7 +178,7 @@ Partial Public Class Form1
         Dim Command As String = "$WP+SETEVT+" & CmdIndex & "=" & TextBox22.Text & "," & ComboBox15.SelectedItem & ",?"
         Dim CmdText As String = "Abfrage Geozaun ID " & ComboBox15.SelectedItem
         Try
-            SerialPort1.Write(Command & Chr(13))
+            SerialPort1.Write(Command & vbCr)
             CmdIndex = CmdIndex + 1
             Label17.Text = CmdIndex
             AppendGridView(DataGridView2, Command, CmdText, "", "1")
@@ -193,7 +193,7 @@ Partial Public Class Form1
         Dim Command As String = "$WP+CLEVT+" & CmdIndex & "=" & TextBox22.Text & ",255"
         Dim CmdText As String = "Alle Zäune gelöscht"
         Try
-            SerialPort1.Write(Command & Chr(13))
+            SerialPort1.Write(Command & vbCr)
             CmdIndex = CmdIndex + 1
             Label17.Text = CmdIndex
             AppendGridView(DataGridView2, Command, CmdText, "", "1")
@@ -207,7 +207,7 @@ Partial Public Class Form1
         Dim Command As String = "$WP+CLEVT+" & CmdIndex & "=" & TextBox22.Text & "," & ComboBox15.SelectedItem
         Dim CmdText As String = "Geozaun ID " & ComboBox15.SelectedItem & " gelöscht"
         Try
-            SerialPort1.Write(Command & Chr(13))
+            SerialPort1.Write(Command & vbCr)
             CmdIndex = CmdIndex + 1
             Label17.Text = CmdIndex
             AppendGridView(DataGridView2, Command, CmdText, "", "1")
@@ -274,7 +274,7 @@ Partial Public Class Form1
         Dim Command As String = "$WP+NMEA+" & CmdIndex & "=" & TextBox22.Text & ",1"
         Dim CmdText As String = "NMEA Ausgabe aktiviert"
         Try
-            SerialPort1.Write(Command & Chr(13))
+            SerialPort1.Write(Command & vbCr)
             CmdIndex = CmdIndex + 1
             Label17.Text = CmdIndex
             AppendGridView(DataGridView2, Command, CmdText, "", "1")
@@ -317,7 +317,7 @@ Partial Public Class Form1
                 SerialPort1.Open()
             End If
 
-            SerialPort1.Write(DeviceCmd & Chr(13))
+            SerialPort1.Write(DeviceCmd & vbCr)
             ' These two handlers log the counter in the third column, while the other senders pass
             ' an empty string.
             AppendGridView(DataGridView2, DeviceCmd, "Diagnose (Akkupannung, GSM)", CmdIndex, "1")
@@ -338,7 +338,7 @@ Partial Public Class Form1
                 SerialPort1.Open()
             End If
 
-            SerialPort1.Write(DeviceCmd & Chr(13))
+            SerialPort1.Write(DeviceCmd & vbCr)
             AppendGridView(DataGridView2, DeviceCmd, "Detaildiagnose GSM", CmdIndex, "1")
             Label17.Text = CmdIndex + 1
         Catch ex As Exception
@@ -356,7 +356,7 @@ Partial Public Class Form1
         Dim Command As String = "$WP+NMEA+" & CmdIndex & "=" & TextBox22.Text & ",0"
         Dim CmdText As String = "NMEA Ausgabe deaktiviert"
         Try
-            SerialPort1.Write(Command & Chr(13))
+            SerialPort1.Write(Command & vbCr)
             CmdIndex = CmdIndex + 1
             Label17.Text = CmdIndex
             AppendGridView(DataGridView2, Command, CmdText, "", "1")
