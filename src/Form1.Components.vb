@@ -22,7 +22,7 @@ Partial Public Class Form1
     Private Delegate Sub AppendTextBoxDelegate(ByVal TB As TextBox, ByVal txt As String)
     Private Delegate Sub ChangeButtonDelegate(ByVal but As Button, ByVal state As String)
     Private Delegate Sub VisibleButtonDelegate(ByVal but As Button, ByVal state As String)
-    Private Delegate Sub AppendGridDelegate(ByVal TB2 As DataGridView, ByVal txt As String, ByVal command_label As String, ByVal counter As String, ByVal direction As String)
+    Private Delegate Sub AppendGridDelegate(ByVal grid As DataGridView, ByVal txt As String, ByVal command_label As String, ByVal counter As String, ByVal direction As String)
 
     Public Class MyComboitem
         Public ReadOnly ID As Integer
@@ -232,16 +232,16 @@ Partial Public Class Form1
 
     Private Sub Button28_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button28.Click
         Dim befehlsnummer As Integer
-        Dim process As Thread
+        Dim sendThread As Thread
         ' The current number is used without incrementing it, so this request refers to the last
         ' command sent by Button22.
         befehlsnummer = CInt(Label17.Text)
         Try
-            process = New Thread(New ParameterizedThreadStart(AddressOf writeSerial))
-            process.IsBackground = True
+            sendThread = New Thread(New ParameterizedThreadStart(AddressOf writeSerial))
+            sendThread.IsBackground = True
             ' The port, the command text and the selected combo item are passed together as one
             ' object array, because ParameterizedThreadStart accepts only a single argument.
-            process.Start(New Object() {SerialPort1, "$WP+UNCFG+" & befehlsnummer & "=" & TextBox22.Text & ",?", ComboBox20.SelectedItem})
+            sendThread.Start(New Object() {SerialPort1, "$WP+UNCFG+" & befehlsnummer & "=" & TextBox22.Text & ",?", ComboBox20.SelectedItem})
         Catch ex As Exception
 
         End Try

@@ -129,14 +129,14 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub AppendGridView(ByVal TB2 As DataGridView, ByVal txt As String, ByVal command_label As String, ByVal counter As String, ByVal direction As String)
+    Private Sub AppendGridView(ByVal grid As DataGridView, ByVal txt As String, ByVal command_label As String, ByVal counter As String, ByVal direction As String)
         Dim status As String
         'dieser kompliziert aussehende block prüft ob wir auf dem richtigen thread sind, wenn nicht geht er hier rein, 
         'ruft sich dann nochmal selbst auf aber in seinem eigenen thread diesmal.
         'das muss sein um threadübergreifende kommunikation zu ermöglichen.
-        If TB2.InvokeRequired Then
+        If grid.InvokeRequired Then
             Try
-                TB2.Invoke(New AppendGridDelegate(AddressOf AppendGridView), New Object() {TB2, txt, command_label, counter, direction})
+                grid.Invoke(New AppendGridDelegate(AddressOf AppendGridView), New Object() {grid, txt, command_label, counter, direction})
             Catch ex As Exception
 
             End Try
@@ -144,7 +144,7 @@ Partial Public Class Form1
             Dim value As String
             ' The target table is chosen by the control's Name, so renaming a grid changes which
             ' branch runs.
-            If TB2.Name = "DataGridView1" Then
+            If grid.Name = "DataGridView1" Then
                 If txt.Split(",")(0) = "An Gerät" Then
                     MessageBox.Show("Fehler Logger: " + txt)
                 Else
@@ -152,19 +152,19 @@ Partial Public Class Form1
                     Dim row() As String
                     ' The row number is the count before adding, plus one. The text needs at least
                     ' nine comma fields, else the index throws.
-                    row = {TB2.Rows.Count + 1, txt.Split(",")(0), txt.Split(",")(1), txt.Split(",")(2), txt.Split(",")(3), txt.Split(",")(4), txt.Split(",")(5), txt.Split(",")(6), txt.Split(",")(7), txt.Split(",")(8)}
-                    TB2.Rows.Add(row)
-                    AppendTextBox(TextBox6, TB2.Rows.Count)
+                    row = {grid.Rows.Count + 1, txt.Split(",")(0), txt.Split(",")(1), txt.Split(",")(2), txt.Split(",")(3), txt.Split(",")(4), txt.Split(",")(5), txt.Split(",")(6), txt.Split(",")(7), txt.Split(",")(8)}
+                    grid.Rows.Add(row)
+                    AppendTextBox(TextBox6, grid.Rows.Count)
                 End If
-            ElseIf TB2.Name = "DataGridView3" Then
+            ElseIf grid.Name = "DataGridView3" Then
                 Dim row() As String
                 ' Needs at least six comma fields.
                 row = {Date.Now, txt.Split(",")(0) + " " + txt.Split(",")(1), txt.Split(",")(2), txt.Split(",")(3), txt.Split(",")(4), txt.Split(",")(5)}
-                TB2.Rows.Add(row)
-                TB2.Sort(TB2.Columns(0), System.ComponentModel.ListSortDirection.Descending)
+                grid.Rows.Add(row)
+                grid.Sort(grid.Columns(0), System.ComponentModel.ListSortDirection.Descending)
                 ' Above 100 rows the whole table is emptied, not trimmed to 100.
-                If TB2.Rows.Count > 100 Then
-                    TB2.Rows.Clear()
+                If grid.Rows.Count > 100 Then
+                    grid.Rows.Clear()
                 End If
             Else
                 Try
@@ -190,8 +190,8 @@ Partial Public Class Form1
                 Else
                     row = {Date.Now, "Von Gerät", command_label, value, txt, status}
                 End If
-                TB2.Rows.Add(row)
-                TB2.Sort(TB2.Columns(0), System.ComponentModel.ListSortDirection.Descending)
+                grid.Rows.Add(row)
+                grid.Sort(grid.Columns(0), System.ComponentModel.ListSortDirection.Descending)
             End If
         End If
     End Sub
